@@ -398,6 +398,9 @@ Namespace com.calvidor.hal1
         End Function
     End Class
     
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetDocTypesCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetDocTypesCompletedEventArgs)
+    
     ''' <summary>
     ''' Event arguments for TALVEVAN_GetDocTypesCompleted. They carry the outcome of one event-based
     ''' call, and Result gives the returned XML text.
@@ -434,6 +437,9 @@ Namespace com.calvidor.hal1
         End Property
     End Class
     
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetEmployerDocTypesCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetEmployerDocTypesCompletedEventArgs)
+    
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
@@ -454,6 +460,9 @@ Namespace com.calvidor.hal1
             End Get
         End Property
     End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetCaseDataCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetCaseDataCompletedEventArgs)
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -476,6 +485,9 @@ Namespace com.calvidor.hal1
         End Property
     End Class
     
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetMultiDataCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetMultiDataCompletedEventArgs)
+    
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
@@ -496,6 +508,9 @@ Namespace com.calvidor.hal1
             End Get
         End Property
     End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetEmployerDataCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetEmployerDataCompletedEventArgs)
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -518,10 +533,37 @@ Namespace com.calvidor.hal1
         End Property
     End Class
     
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetWorkerInfoCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetWorkerInfoCompletedEventArgs)
+    
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
     Public Class TALVEVAN_GetWorkerInfoCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),String)
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TALVEVAN_GetWorkerInformationCompletedEventHandler(ByVal sender As Object, ByVal e As TALVEVAN_GetWorkerInformationCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class TALVEVAN_GetWorkerInformationCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object

@@ -99,7 +99,7 @@ Public Class DHFSCOM
 
             If objMethod Is Nothing Then
                 LogEvent("PerformServiceCall", "GetMethod(" & strProcedureName & ") returned null", EventLogEntryType.Error, strServiceLog)
-                strResults = BuildErrorReport(strParms, cst_FAIL_GETTYPE, cstWRAP1003, _
+                strResults = BuildErrorReport(strParms, cst_FAIL_GETMETHOD, cstWRAP1003, _
                 cstWRAP1003Detail, CStr(Date.Now), "objGenericObject.GetMethod", strProcedureName, _
                 CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), "None", "None")
 
@@ -349,7 +349,7 @@ Public Class DHFSCOM
                 ' Each child of the parameters node must be an element with at least one
                 ' attribute. Its first attribute becomes the name, and any other child throws.
                 strAttributeName = objItem.Attributes(0).Value
-                objXmlNode = objItem.SelectSingleNode("//ParameterValue")
+                objXmlNode = objItem.SelectSingleNode(cstXMLParmSearchName)
                 strValue = objXmlNode.InnerText
 
                 ' Example: attribute value "id" and parameter value "42" give "id=42".

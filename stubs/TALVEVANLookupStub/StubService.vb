@@ -3,7 +3,6 @@
 ' request alone: the operation's name and each parameter read from strParmXML. No data behind it.
 ' Run: mono TALVEVANLookupStub.exe PREFIX USER PASSWORD
 '  e.g. mono TALVEVANLookupStub.exe http://127.0.0.1:8080/TALVEVANValidate/ scott tiger
-Imports System.IO
 Imports System.Net
 Imports System.Text
 Imports System.Threading

@@ -163,7 +163,7 @@ Public Class DHFSCOM
             ' and ambiguous method names. All return a report instead of throwing.
             strMessage = BuildErrorReport(strParms, cst_FAIL_GENERIC, cstWRAP1004, _
             cstWRAP1004Detail, CStr(Date.Now), "objmethod.invoke", objGeneral.ToString, objGeneral.GetType.ToString, _
-            CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objGeneral.Message)
+            CStr(ConfigurationManager.AppSettings("QUADEVEX.SERVICE.URL")), objGeneral.Message)
 
             LogEvent("PerformServiceCall", "objGeneralException is " & strMessage, EventLogEntryType.Error, strServiceLog)
 
@@ -196,7 +196,7 @@ Public Class DHFSCOM
         strErrorReport = strErrorReport & "<TALVEVANFunctionErrorDetail>" & strTALVEVANFunctionErrorDetail & "</TALVEVANFunctionErrorDetail> "
         strErrorReport = strErrorReport & "<TALVEVANFunctionErrorDateTime>" & strTALVEVANFunctionErrorDateTime & "</TALVEVANFunctionErrorDateTime>"
         strErrorReport = strErrorReport & "<TALVEVANFunctionErrorCallerID>" & strTALVEVANFunctionErrorCallerID & "</TALVEVANFunctionErrorCallerID>"
-        strErrorReport = strErrorReport & "<TALVEVANFunctionErrored>" & strTALVEVANFunctionErrored & "</TALVEVANFunctionErrored>"
+        strErrorReport = strErrorReport & "<TALVEVANFunctionErrored>" & System.Security.SecurityElement.Escape(strTALVEVANFunctionErrored) & "</TALVEVANFunctionErrored>"
 
         strErrorReport = strErrorReport & "<FunctionParameters>"
 
@@ -210,7 +210,7 @@ Public Class DHFSCOM
             strArguments = "<FunctionParameterCount>" & CStr(objArguments.Length) & "</FunctionParameterCount>"
             ' Example: two parameters give a count of 2, then elements 0 and 1 in order.
             For intLoop As Integer = 1 To objArguments.Length
-                strArguments = strArguments & "<FunctionParameter>" & objArguments(intLoop - 1) & "</FunctionParameter>"
+                strArguments = strArguments & "<FunctionParameter>" & System.Security.SecurityElement.Escape(objArguments(intLoop - 1)) & "</FunctionParameter>"
             Next
         End If
 
@@ -221,9 +221,9 @@ Public Class DHFSCOM
 
         'handle System Exceptions
 
-        strSystemException = "<SystemException><SystemExceptionDescription>" & strSystemExceptionDescription & "</SystemExceptionDescription>"
-        strSystemException = strSystemException & "<SystemExceptionType>" & strSystemExceptionType & "</SystemExceptionType>"
-        strSystemException = strSystemException & "<SystemExceptionMessage>" & strSystemExceptionMessage & "</SystemExceptionMessage>"
+        strSystemException = "<SystemException><SystemExceptionDescription>" & System.Security.SecurityElement.Escape(strSystemExceptionDescription) & "</SystemExceptionDescription>"
+        strSystemException = strSystemException & "<SystemExceptionType>" & System.Security.SecurityElement.Escape(strSystemExceptionType) & "</SystemExceptionType>"
+        strSystemException = strSystemException & "<SystemExceptionMessage>" & System.Security.SecurityElement.Escape(strSystemExceptionMessage) & "</SystemExceptionMessage>"
         strSystemException = strSystemException & "</SystemException>"
 
         strErrorReport = strErrorReport & strSystemException & "</TALVEVANServiceError>"

@@ -26,7 +26,8 @@ Public Class PerformServiceCallTests
 
     Private Function RunExample(ByVal strRequest As String, Optional ByVal strUrl As String = Nothing,
                                 Optional ByVal strLogLevel As String = "Error",
-                                Optional ByVal strUID As String = cstUID, Optional ByVal strPWD As String = cstPWD) As String
+                                Optional ByVal strUID As String = cstUID, Optional ByVal strPWD As String = cstPWD,
+                                Optional ByVal blnWithUrl As Boolean = True) As String
         Dim strBuilt As String = AppDomain.CurrentDomain.BaseDirectory
         For Each strFile As String In {"Example.exe", "QUADEVEX.dll"}
             File.Copy(Path.Combine(strBuilt, strFile), Path.Combine(strFolder, strFile))
@@ -41,6 +42,7 @@ Public Class PerformServiceCallTests
                     <add key="QUADEVEX.SERVICE.EVENT.VIEWER.LOG.PATH" value=<%= strLogFolder %>/>
                 </appSettings>
             </configuration>
+        If Not blnWithUrl Then objConfig.<appSettings>.<add>.First().Remove()
         objConfig.Save(Path.Combine(strFolder, "Example.exe.config"))
         File.WriteAllText(Path.Combine(strFolder, "request.xml"), strRequest)
 
@@ -56,6 +58,7 @@ Public Class PerformServiceCallTests
     Private Shared Sub AssertErrorReport(ByVal strReport As String, ByVal strErrorID As String, ByVal strParameters As String)
         Assert.StartsWith("<?xml version=""1.0"" ?><TALVEVANServiceError><TALVEVANException><TALVEVANFunctionErrorID>" & strErrorID & "<", strReport)
         Assert.Contains(strParameters, strReport)
+        XDocument.Parse(strReport) ' exception texts under Mono hold '<'
     End Sub
 
     <Fact>
@@ -69,9 +72,11 @@ Public Class PerformServiceCallTests
         AssertErrorReport(RunExample(StubFixture.Request("TALVEVAN_GetNothing")), "WRAP-1003", cstTwoParameters)
     End Sub
 
-    <Fact>
-    Public Sub MissingProcedureNameGivesWRAP1004WithNoParameters()
-        AssertErrorReport(RunExample(StubFixture.Request(Nothing)), "WRAP-1004", "<FunctionParameters></FunctionParameters>")
+    <Theory>
+    <InlineData(Nothing, True)>
+    <InlineData("TALVEVAN_GetCaseData", False)>
+    Public Sub MissingProcedureNameOrServiceUrlGivesWRAP1004WithNoParameters(ByVal strProcedureName As String, ByVal blnWithUrl As Boolean)
+        AssertErrorReport(RunExample(StubFixture.Request(strProcedureName), blnWithUrl:=blnWithUrl), "WRAP-1004", "<FunctionParameters></FunctionParameters>")
     End Sub
 
     <Fact>

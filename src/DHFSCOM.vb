@@ -129,11 +129,11 @@ Public Class DHFSCOM
                         cstWRAP1005Detail, CStr(Date.Now), "objmethod.invoke", CStr(objWebException.Status), objWebException.GetType.ToString, _
                         CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
                     ElseIf objWebException.Status = WebExceptionStatus.Timeout Then
-                        strMessage = BuildErrorReport(strParms, csstFAIL_INVOKE, cstWRAP1006, _
+                        strMessage = BuildErrorReport(strParms, cst_FAIL_INVOKE, cstWRAP1006, _
                         cstWRAP1006Detail, CStr(Date.Now), "objmethod.invoke", objInvokeException.ToString, objInvokeException.GetType.ToString, _
                         CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
                     Else
-                        strMessage = BuildErrorReport(strParms, csstFAIL_INVOKE, cstWRAP1001, _
+                        strMessage = BuildErrorReport(strParms, cst_FAIL_INVOKE, cstWRAP1001, _
                         cstWRAP1001Detail, CStr(Date.Now), "objmethod.invoke", objInvokeException.ToString, objInvokeException.GetType.ToString, _
                         CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
 
@@ -141,7 +141,7 @@ Public Class DHFSCOM
 
                 Else
 
-                    strMessage = BuildErrorReport(strParms, csstFAIL_INVOKE, cstWRAP1001, _
+                    strMessage = BuildErrorReport(strParms, cst_FAIL_INVOKE, cstWRAP1001, _
                     cstWRAP1001Detail, CStr(Date.Now), "objmethod.invoke", objInvokeException.ToString, objInvokeException.GetType.ToString, _
                     CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
 

@@ -1,7 +1,7 @@
 Module QuadeVex_AppConstants
 
     ''QUADEVEX ERRORS
-    Public Const csstFAIL_INVOKE As String = "WRAP-1001"
+    Public Const cst_FAIL_INVOKE As String = "WRAP-1001"
     ''' <summary>
     ''' These IDs go into the TALVEVANFunctionErrorID element of the error report.
     ''' </summary>

@@ -27,10 +27,8 @@ Public Class DHFSCOM
         Dim strPWD As String
         Dim objReturn As Object
         Dim strParms() As String
-        ' The passphrase and IV literals here equal cstPassPhrase and cstInitVector, so the UID
-        ' and PWD config values must be ones this SecureLogin pair can decrypt. Change both places
-        ' together.
-        Dim objSecPwd As SecureLogin = New SecureLogin("PASSPHRASE_PLACEHOLDER", "IV_PLACEHOLDER16")
+        ' The UID and PWD config values must be ones this passphrase and IV can decrypt.
+        Dim objSecPwd As SecureLogin = New SecureLogin(cstPassPhrase, cstInitVector)
 
         Try
             '--------------------------------------------------------------------
@@ -40,8 +38,8 @@ Public Class DHFSCOM
             Try
                 ' GetValue throws when a key is absent. If either log key is missing, both fall
                 ' back to the defaults below, even a level that was already read.
-                strServiceLogLevel = CType(settingsReader.GetValue("QUADEVEX.SERVICE.EVENT.VIEWER.LOG.LEVEL", GetType(System.String)), String)
-                strServiceLog = CType(settingsReader.GetValue("QUADEVEX.SERVICE.EVENT.VIEWER.LOG.PATH", GetType(System.String)), String)
+                strServiceLogLevel = CType(settingsReader.GetValue(cstApConfigLogLevel, GetType(System.String)), String)
+                strServiceLog = CType(settingsReader.GetValue(cstApConfigLogPath, GetType(System.String)), String)
 
             Catch objExcept As SystemException
                 'default to error and empty entry
@@ -58,14 +56,14 @@ Public Class DHFSCOM
             intLogLevel = GetLogLevel(strServiceLogLevel)
             ' The UID, PWD and URL keys have no fallback. A missing key throws to the outer catch
             ' and returns a general error report.
-            strUID = objSecPwd.Decrypt(settingsReader.GetValue("QUADEVEX.SERVICE.UID", GetType(System.String)))
-            strPWD = objSecPwd.Decrypt(settingsReader.GetValue("QUADEVEX.SERVICE.PWD", GetType(System.String)))
+            strUID = objSecPwd.Decrypt(settingsReader.GetValue(cstApConfigUID, GetType(System.String)))
+            strPWD = objSecPwd.Decrypt(settingsReader.GetValue(cstApConfigPWD, GetType(System.String)))
 
             c = New NetworkCredential(strUID, strPWD)
             ' The proxy is a field reused across calls, so credentials and URL are set again on
             ' every call.
             objValidateProdReference.Credentials = c
-            objValidateProdReference.Url = CType(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String)), String)
+            objValidateProdReference.Url = CType(settingsReader.GetValue(cstApConfigURL, GetType(System.String)), String)
 
             '--------------------------------------------------------------------
             ' End reading external config file items
@@ -85,7 +83,7 @@ Public Class DHFSCOM
                 LogEvent("PerformServiceCall", "GetType returned null", EventLogEntryType.Error, strServiceLog)
                 strResults = BuildErrorReport(strParms, cst_FAIL_GETTYPE, cstWRAP1002, _
                 cstWRAP1002Detail, CStr(Date.Now), "objvalidateProdReference.GetType", strProcedureName, _
-                CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), "None", "None")
+                CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), "None", "None")
                 PerformServiceCall = strResults
                 Exit Function
             End If
@@ -101,7 +99,7 @@ Public Class DHFSCOM
                 LogEvent("PerformServiceCall", "GetMethod(" & strProcedureName & ") returned null", EventLogEntryType.Error, strServiceLog)
                 strResults = BuildErrorReport(strParms, cst_FAIL_GETMETHOD, cstWRAP1003, _
                 cstWRAP1003Detail, CStr(Date.Now), "objGenericObject.GetMethod", strProcedureName, _
-                CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), "None", "None")
+                CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), "None", "None")
 
                 PerformServiceCall = strResults
                 Exit Function
@@ -127,15 +125,15 @@ Public Class DHFSCOM
                     If objWebException.Status = WebExceptionStatus.ConnectFailure Then
                         strMessage = BuildErrorReport(strParms, cst_FAIL_ACCESS, cstWRAP1005, _
                         cstWRAP1005Detail, CStr(Date.Now), "objmethod.invoke", CStr(objWebException.Status), objWebException.GetType.ToString, _
-                        CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
+                        CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), objInvokeException.Message)
                     ElseIf objWebException.Status = WebExceptionStatus.Timeout Then
                         strMessage = BuildErrorReport(strParms, cst_FAIL_INVOKE, cstWRAP1006, _
                         cstWRAP1006Detail, CStr(Date.Now), "objmethod.invoke", objInvokeException.ToString, objInvokeException.GetType.ToString, _
-                        CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
+                        CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), objInvokeException.Message)
                     Else
                         strMessage = BuildErrorReport(strParms, cst_FAIL_INVOKE, cstWRAP1001, _
                         cstWRAP1001Detail, CStr(Date.Now), "objmethod.invoke", objInvokeException.ToString, objInvokeException.GetType.ToString, _
-                        CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
+                        CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), objInvokeException.Message)
 
                     End If
 
@@ -143,7 +141,7 @@ Public Class DHFSCOM
 
                     strMessage = BuildErrorReport(strParms, cst_FAIL_INVOKE, cstWRAP1001, _
                     cstWRAP1001Detail, CStr(Date.Now), "objmethod.invoke", objInvokeException.ToString, objInvokeException.GetType.ToString, _
-                    CStr(settingsReader.GetValue("QUADEVEX.SERVICE.URL", GetType(System.String))), objInvokeException.Message)
+                    CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), objInvokeException.Message)
 
 
                 End If
@@ -163,7 +161,7 @@ Public Class DHFSCOM
             ' and ambiguous method names. All return a report instead of throwing.
             strMessage = BuildErrorReport(strParms, cst_FAIL_GENERIC, cstWRAP1004, _
             cstWRAP1004Detail, CStr(Date.Now), "objmethod.invoke", objGeneral.ToString, objGeneral.GetType.ToString, _
-            CStr(ConfigurationManager.AppSettings("QUADEVEX.SERVICE.URL")), objGeneral.Message)
+            CStr(ConfigurationManager.AppSettings(cstApConfigURL)), objGeneral.Message)
 
             LogEvent("PerformServiceCall", "objGeneralException is " & strMessage, EventLogEntryType.Error, strServiceLog)
 
@@ -305,8 +303,8 @@ Public Class DHFSCOM
         ' in the request.
         objXMLDoc.LoadXml(strXML)
 
-        'Select Node by Name "TALVEVAN_PROCEDURENAME"
-        objXMLNode = objXMLDoc.SelectSingleNode("//TALVEVAN_ProcedureName")
+        'Select Node by Name cstXMLProcedureName
+        objXMLNode = objXMLDoc.SelectSingleNode("//" & cstXMLProcedureName)
         ' XPath names are case-sensitive, so the element must be exactly TALVEVAN_ProcedureName.
         ' If it is absent, the node is Nothing, this line throws, and the caller returns a general
         ' error report.

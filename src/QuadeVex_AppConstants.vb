@@ -56,9 +56,6 @@ Module QuadeVex_AppConstants
 
     'CONFIG FILE ENTRIES
     Public Const cstApConfigURL As String = "QUADEVEX.SERVICE.URL"
-    ''' <summary>
-    ''' DHFSCOM reads these keys by literal strings, so a key rename has to be made there as well.
-    ''' </summary>
     Public Const cstApConfigUID As String = "QUADEVEX.SERVICE.UID"
     Public Const cstApConfigPWD As String = "QUADEVEX.SERVICE.PWD"
     Public Const cstApConfigLogLevel As String = "QUADEVEX.SERVICE.EVENT.VIEWER.LOG.LEVEL"

@@ -7,7 +7,6 @@ Imports System.Web.Services.Protocols
 
 Public Class DHFSCOM
     Private objValidateProdReference As New QUADEVEX.com.calvidor.hal1.TALVEVANLookup
-    Private c As NetworkCredential
     Private intLogLevel As Integer
 
 
@@ -15,7 +14,6 @@ Public Class DHFSCOM
     'The routine reads the procedure name from the XML, reflects the method on the service reference, makes the call by name, and returns the value
     Public Function PerformServiceCall(ByVal strProcedureXML As String, ByVal strCallerID As String) As String
         Dim settingsReader As AppSettingsReader = New AppSettingsReader
-        Dim strResults As String
         Dim strServiceLogLevel As String
         Dim strServiceLog As String
         Dim strProcedureName As String
@@ -59,10 +57,9 @@ Public Class DHFSCOM
             strUID = objSecPwd.Decrypt(settingsReader.GetValue(cstApConfigUID, GetType(System.String)))
             strPWD = objSecPwd.Decrypt(settingsReader.GetValue(cstApConfigPWD, GetType(System.String)))
 
-            c = New NetworkCredential(strUID, strPWD)
             ' The proxy is a field reused across calls, so credentials and URL are set again on
             ' every call.
-            objValidateProdReference.Credentials = c
+            objValidateProdReference.Credentials = New NetworkCredential(strUID, strPWD)
             objValidateProdReference.Url = CType(settingsReader.GetValue(cstApConfigURL, GetType(System.String)), String)
 
             '--------------------------------------------------------------------
@@ -81,11 +78,9 @@ Public Class DHFSCOM
 
             If objType Is Nothing Then
                 LogEvent("PerformServiceCall", "GetType returned null", EventLogEntryType.Error, strServiceLog)
-                strResults = BuildErrorReport(strParms, cst_FAIL_GETTYPE, cstWRAP1002, _
+                Return BuildErrorReport(strParms, cst_FAIL_GETTYPE, cstWRAP1002, _
                 cstWRAP1002Detail, CStr(Date.Now), "objvalidateProdReference.GetType", strProcedureName, _
                 CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), "None", "None")
-                PerformServiceCall = strResults
-                Exit Function
             End If
 
             'get the call by name, limited to the web methods of the service reference.
@@ -97,12 +92,9 @@ Public Class DHFSCOM
 
             If objMethod Is Nothing Then
                 LogEvent("PerformServiceCall", "GetMethod(" & strProcedureName & ") returned null", EventLogEntryType.Error, strServiceLog)
-                strResults = BuildErrorReport(strParms, cst_FAIL_GETMETHOD, cstWRAP1003, _
+                Return BuildErrorReport(strParms, cst_FAIL_GETMETHOD, cstWRAP1003, _
                 cstWRAP1003Detail, CStr(Date.Now), "objGenericObject.GetMethod", strProcedureName, _
                 CStr(settingsReader.GetValue(cstApConfigURL, GetType(System.String))), "None", "None")
-
-                PerformServiceCall = strResults
-                Exit Function
             End If
 
             Try

@@ -227,7 +227,7 @@ Public Class DHFSCOM
     'strMessage defines the long description for the event
     'logLevel defines the message importance - error, information, warning etc. 
     'strLogPath is the folder configured within the application config file. 
-    Private Function LogEvent(ByVal strMethodName As String, ByVal strMessage As String, ByVal logLevel As EventLogEntryType, _
+    Private Sub LogEvent(ByVal strMethodName As String, ByVal strMessage As String, ByVal logLevel As EventLogEntryType, _
     ByVal strLogPath As String)
         Dim objFileWriter As IO.StreamWriter
 
@@ -265,7 +265,7 @@ Public Class DHFSCOM
                 End If
             End Try
         End If
-    End Function
+    End Sub
 
     'GetLogLevel accepts the string from the Application config file, determines which enumeration is required
     'and returns it

@@ -10,7 +10,7 @@ Public Class DHFSCOM
     Private intLogLevel As Integer
 
 
-    'PerformSeviceCall is the public startup method. It receives the XML procedure, and returns the reaponse XML file.
+    'PerformServiceCall is the public startup method. It receives the XML procedure, and returns the response XML file.
     'The routine reads the procedure name from the XML, reflects the method on the service reference, makes the call by name, and returns the value
     Public Function PerformServiceCall(ByVal strProcedureXML As String, ByVal strCallerID As String) As String
         Dim settingsReader As AppSettingsReader = New AppSettingsReader
